@@ -25,7 +25,8 @@ Public Class FireFoxBar
             Throw New System.IndexOutOfRangeException
         End If
         Dim tmpItem As FFItem = DirectCast(Me.GetControlFromPosition(Me.SelectedIndex, 0), FFItem)
-        tmpItem.Selected = False
+        ' After a removal the old selected item may be gone.
+        If tmpItem IsNot Nothing Then tmpItem.Selected = False
         Me._SelectedIndex = value
         tmpItem = DirectCast(Me.GetControlFromPosition(Me.SelectedIndex, 0), FFItem)
         tmpItem.Selected = True
@@ -72,7 +73,11 @@ Public Class FireFoxBar
         ' 2.
         e.Control.Name = "FFItem" & Me.Controls.Count
         Dim newItem As FFItem = TryCast(e.Control, FFItem)
-        If newItem IsNot Nothing Then newItem.Index = Me.Controls.Count - 1
+        If newItem IsNot Nothing Then
+            newItem.Index = Me.Controls.Count - 1
+            ' Mono's GetControlFromPosition finds only cells set explicitly.
+            Me.SetCellPosition(newItem, New TableLayoutPanelCellPosition(newItem.Index, 0))
+        End If
         ' The handler is attached even to controls removed just below, so OnControlRemoved always
         ' has one to detach.
         AddHandler e.Control.Click, AddressOf Me.InnerControlClicked
@@ -85,15 +90,16 @@ Public Class FireFoxBar
         RemoveHandler e.Control.Click, AddressOf InnerControlClicked
         MyBase.OnControlRemoved(e)
         If Not Me.Controls.Count = 0 Then Me.Controls(Me.Controls.Count - 1).Anchor = AnchorStyles.Left
+        Dim i As Integer
+        ' Indexes and cells are renumbered from the items' places so click lookups match the layout
+        ' after a removal.
+        For i = 0 To Me.Controls.Count - 1
+            DirectCast(Me.Controls(i), FFItem).Index = i
+            Me.SetCellPosition(Me.Controls(i), New TableLayoutPanelCellPosition(i, 0))
+        Next
         ' With 3 items and index 2 selected, removing one moves the selection to 1. No event is
         ' raised for this move.
-        If Me.SelectedIndex + 1 > Me.Controls.Count Then Me.SetSelectedIndex(Me.Controls.Count - 1)
-        Dim i As Integer
-        ' Indexes are renumbered from column positions so click lookups match the layout after a
-        ' removal.
-        For i = 0 To Me.ColumnCount - 1
-            DirectCast(Me.GetControlFromPosition(i, 0), FFItem).Index = i
-        Next
+        If Me.SelectedIndex + 1 > Me.Controls.Count And Not Me.Controls.Count = 0 Then Me.SetSelectedIndex(Me.Controls.Count - 1)
     End Sub
     Protected Overrides Sub OnCellPaint(ByVal e As System.Windows.Forms.TableLayoutCellPaintEventArgs)
         MyBase.OnCellPaint(e)

@@ -24,7 +24,8 @@ Public Class FireFoxPane
         If value < 0 Or value >= Controls.Count Then Throw New IndexOutOfRangeException
 
         Dim item As FFItem = GetControlFromPosition(0, SelectedIndex)
-        item.Selected = False
+        ' After a removal the old selected item may be gone.
+        If item IsNot Nothing Then item.Selected = False
         _SelectedIndex = value
         item = GetControlFromPosition(0, SelectedIndex)
         item.Selected = True
@@ -76,7 +77,12 @@ Public Class FireFoxPane
         ' Both values come from the count after the add. Example: the third item gets Name
         ' "FFItem3" and Index 2.
         e.Control.Name = "FFItem" & Controls.Count
-        DirectCast(e.Control, FFItem).Index = Controls.Count - 1
+        Dim newItem As FFItem = TryCast(e.Control, FFItem)
+        If newItem IsNot Nothing Then
+            newItem.Index = Controls.Count - 1
+            ' Mono's GetControlFromPosition finds only cells set explicitly.
+            SetCellPosition(newItem, New TableLayoutPanelCellPosition(0, newItem.Index))
+        End If
         AddHandler e.Control.Click, AddressOf InnerControlClicked
         If Not TypeOf e.Control Is FFItem Then Controls.Remove(e.Control)
 
@@ -87,13 +93,14 @@ Public Class FireFoxPane
         MyBase.OnControlRemoved(e)
 
         If (Controls.Count <> 0) Then Controls(Controls.Count - 1).Anchor = AnchorStyles.Top
-        ' If the selection now points past the last item, it moves to the last one.
-        If SelectedIndex + 1 > Controls.Count Then SetSelectedIndex(Controls.Count - 1)
-
-        ' Renumber the items so each Index matches its row again after a removal.
-        For i As Integer = 0 To RowCount - 1
-            DirectCast(GetControlFromPosition(0, i), FFItem).Index = i
+        ' Renumber the items so each Index and row match the item's place again after a removal.
+        For i As Integer = 0 To Controls.Count - 1
+            DirectCast(Controls(i), FFItem).Index = i
+            SetCellPosition(Controls(i), New TableLayoutPanelCellPosition(0, i))
         Next
+
+        ' If the selection now points past the last item, it moves to the last one.
+        If SelectedIndex + 1 > Controls.Count And Controls.Count <> 0 Then SetSelectedIndex(Controls.Count - 1)
     End Sub
 
     Protected Overrides Sub OnCellPaint(ByVal e As System.Windows.Forms.TableLayoutCellPaintEventArgs)
