@@ -2,7 +2,7 @@ Public Class FileField
 
     ''' <summary>
     ''' Raised only when neither the text box nor the browse button holds focus, as tracked by the
-    ''' two flags below.
+    ''' two flags below and the field's own focus: one part loses focus before the other gets it.
     ''' </summary>
     Public Event LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
 
@@ -55,7 +55,7 @@ Public Class FileField
                 _focusCmd = False
         End Select
 
-        If Not _focusFile AndAlso Not _focusCmd Then
+        If Not _focusFile AndAlso Not _focusCmd AndAlso Not ContainsFocus Then
             RaiseEvent LostFocus(Me, e)
         End If
     End Sub
