@@ -55,6 +55,12 @@ Public Class SettingsControlsTests
         Assert.Equal(1, d.Index)
         d.PerformClick()
         Assert.Equal(1, container.SelectedIndex)
+
+        ' Removing the selected last item, then the only one left.
+        d.Dispose()
+        Assert.True(container.GetItem(0).Selected)
+        container.GetItem(0).Dispose()
+        Assert.Equal(0, container.Controls.Count)
     End Sub
 
     <Theory, InlineData("bar"), InlineData("pane")>

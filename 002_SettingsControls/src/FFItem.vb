@@ -29,8 +29,10 @@ Public Class FFItem
         End Get
         Set(ByVal value As String)
             Me._Text = value
-            Dim TextLen As Integer = CInt(Me.CreateGraphics().MeasureString(value, Me.Font, New PointF(0, 0), New StringFormat(StringFormatFlags.NoWrap)).Width)
-            Dim TextHeight As Integer = CInt(Me.CreateGraphics().MeasureString(value, Me.Font, New PointF(0, 0), New StringFormat(StringFormatFlags.NoWrap)).Height)
+            Dim TextHeight As Integer
+            Using g As Graphics = Me.CreateGraphics(), format As New StringFormat(StringFormatFlags.NoWrap)
+                TextHeight = CInt(g.MeasureString(value, Me.Font, New PointF(0, 0), format).Height)
+            End Using
             ' Height is 32 pixels for the icon plus the height of one unwrapped caption line.
             ' Width is set in OnParentChanged.
             Me.Height = 32 + TextHeight
@@ -78,27 +80,36 @@ Public Class FFItem
         Me.SetStyle(ControlStyles.UserPaint, True)
     End Sub
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        Dim textLen As Integer = CInt(Me.CreateGraphics().MeasureString(Me.Text, Me.Font, New PointF(0, 0), New StringFormat(StringFormatFlags.NoWrap)).Width)
+        Dim textLen As Integer
+        Using format As New StringFormat(StringFormatFlags.NoWrap)
+            textLen = CInt(e.Graphics.MeasureString(Me.Text, Me.Font, New PointF(0, 0), format).Width)
+        End Using
         'General paint procedures.
         '-Fill
         '--If it's selected paint it.
         If Me.Selected Then
             ' Same colour as hover but alpha 100 instead of 50, so the selection looks darker.
-            Dim b As New System.Drawing.SolidBrush(Color.FromArgb(100, 124, 159, 181))
-            e.Graphics.FillRectangle(b, Me.ClientRectangle)
+            Using b As New System.Drawing.SolidBrush(Color.FromArgb(100, 124, 159, 181))
+                e.Graphics.FillRectangle(b, Me.ClientRectangle)
+            End Using
         ElseIf Me.Highlighted Then
-            Dim b As New System.Drawing.SolidBrush(Color.FromArgb(50, 124, 159, 181))
-            e.Graphics.FillRectangle(b, Me.ClientRectangle)
+            Using b As New System.Drawing.SolidBrush(Color.FromArgb(50, 124, 159, 181))
+                e.Graphics.FillRectangle(b, Me.ClientRectangle)
+            End Using
         Else
             ' Uses the parent's BackColor, so painting needs a Parent.
-            e.Graphics.FillRectangle(New System.Drawing.SolidBrush(Me.Parent.BackColor), Me.ClientRectangle)
+            Using b As New System.Drawing.SolidBrush(Me.Parent.BackColor)
+                e.Graphics.FillRectangle(b, Me.ClientRectangle)
+            End Using
         End If
 
         ' The icon is centred horizontally. With Width 60, x = 30 - 16 = 14.
         e.Graphics.DrawImage(Me.Image, New System.Drawing.PointF(CSng((Me.Width / 2) - 16), 0))
         ' The caption starts one pixel below the 32-pixel icon and is centred on its measured
         ' width.
-        e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), CSng(((Me.Width / 2) - (textLen / 2))), 33)
+        Using textBrush As New SolidBrush(Me.ForeColor)
+            e.Graphics.DrawString(Me.Text, Me.Font, textBrush, CSng(((Me.Width / 2) - (textLen / 2))), 33)
+        End Using
     End Sub
     Protected Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
         MyBase.OnParentChanged(e)
