@@ -37,8 +37,7 @@ Public Class FireFoxPane
     ''' </summary>
     Private Sub SetSelIndex(ByVal val As Integer)
         If val < 0 Or val >= Controls.Count Then Throw New IndexOutOfRangeException
-        Dim changed As Boolean = False
-        changed = _SelectedIndex <> val
+        Dim changed As Boolean = _SelectedIndex <> val
         _SelectedIndex = val
         If changed Then RaiseEvent SelectedIndexChanged(Me, New EventArgs)
     End Sub

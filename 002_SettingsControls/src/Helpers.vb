@@ -21,7 +21,7 @@ Public Module Helpers
         ' The brush is disposed after the fill. With the default angle of 90, Color1 is at the top
         ' and Color2 at the bottom.
         Using brushBox As New Drawing2D.LinearGradientBrush(rectGradientArea, Color1, Color2, Angle)
-            g.FillRectangle(brushBox, New Rectangle(rectGradientArea.X, rectGradientArea.Y, rectGradientArea.Width, rectGradientArea.Height))
+            g.FillRectangle(brushBox, rectGradientArea)
         End Using
     End Sub
 
