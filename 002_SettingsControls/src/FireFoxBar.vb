@@ -24,12 +24,12 @@ Public Class FireFoxBar
         If value < 0 Or value >= Me.Controls.Count Then
             Throw New System.IndexOutOfRangeException
         End If
-        Dim tmpItem As FFItem = DirectCast(Me.GetControlFromPosition(Me.SelectedIndex, 0), FFItem)
+        Dim item As FFItem = DirectCast(Me.GetControlFromPosition(Me.SelectedIndex, 0), FFItem)
         ' After a removal the old selected item may be gone.
-        If tmpItem IsNot Nothing Then tmpItem.Selected = False
+        If item IsNot Nothing Then item.Selected = False
         Me._SelectedIndex = value
-        tmpItem = DirectCast(Me.GetControlFromPosition(Me.SelectedIndex, 0), FFItem)
-        tmpItem.Selected = True
+        item = DirectCast(Me.GetControlFromPosition(Me.SelectedIndex, 0), FFItem)
+        item.Selected = True
     End Sub
     ''' <summary>
     ''' Raises SelectedIndexChanged only when the value differs. It does not touch the items'
@@ -108,13 +108,13 @@ Public Class FireFoxBar
     End Sub
     Private Sub InnerControlClicked(ByVal sender As Object, ByVal e As EventArgs)
         'Moves selected index to clicked index and invokes selectedindexchanged event.
-        Dim tmpI As Integer = DirectCast(sender, FFItem).Index
+        Dim index As Integer = DirectCast(sender, FFItem).Index
         ' Clicking the item that is already selected raises no event.
-        If tmpI = Me.SelectedIndex Then Exit Sub
-        Dim tmpItem As FFItem = DirectCast(Me.GetControlFromPosition(Me.SelectedIndex, 0), FFItem)
-        tmpItem.Selected = False
+        If index = Me.SelectedIndex Then Exit Sub
+        Dim item As FFItem = DirectCast(Me.GetControlFromPosition(Me.SelectedIndex, 0), FFItem)
+        item.Selected = False
         DirectCast(sender, FFItem).Selected = True
         ' The Selected flags change before the event, so handlers see the new selection marked.
-        Me.SetSelIndex(tmpI)
+        Me.SetSelIndex(index)
     End Sub
 End Class

@@ -45,7 +45,7 @@ Public Class FireFoxPane
     Public Event SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
 
     ''' <summary>
-    ''' Gets the item of the corrosponding index
+    ''' Gets the item of the corresponding index
     ''' </summary>
     Public Function GetItem(ByVal index As Integer) As FFItem
         If index < 0 Or index >= Controls.Count Then Throw New IndexOutOfRangeException
