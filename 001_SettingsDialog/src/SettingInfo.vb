@@ -68,13 +68,13 @@ Public Class SettingInfo
         Dim Start As Integer
         Dim [End] As Integer
 
-        Dim stuct As String = Nothing
+        Dim modType As String = Nothing
         Start = str.IndexOf("___")
         [End] = str.LastIndexOf("___")
         ' Takes a type only when two separate "___" enclose text and the second is not last; the
         ' added "_" separates the name.
         If Start < [End] And Start + 3 <> [End] And [End] <> str.Length - 3 Then
-            stuct = str.Substring(Start + 3, [End] - (Start + 3))
+            modType = str.Substring(Start + 3, [End] - (Start + 3))
             str = str.Substring(0, Start) + "_" + str.Substring([End] + 3)
         End If
 
@@ -94,7 +94,7 @@ Public Class SettingInfo
         End If
 
         _Name = str.Substring(str.LastIndexOf("_") + 1)
-        _ModType = stuct
+        _ModType = modType
 
         cat = str.Substring(0, str.LastIndexOf("_"))
         SetCategory(cat.Split("_"c))
@@ -237,7 +237,7 @@ Public Class SettingInfoCollection
     End Function
 
     Public Function GetCategories() As SettingCategoryCollection
-        Dim dbl As New SettingCategoryCollection
+        Dim categories As New SettingCategoryCollection
         For Each item As SettingInfo In List
             Dim Main As String = Nothing
             Dim Subs As String = Nothing
@@ -256,15 +256,15 @@ Public Class SettingInfoCollection
                 Subs = item.Category.Substring(item.Category.IndexOf("."))
             End If
 
-            If dbl.IndexOf(Main, Subs) = -1 Then
-                Dim tmp As New SettingCategory
-                tmp.MainCat = Main
-                tmp.SubCats = Subs
-                dbl.Add(tmp)
+            If categories.IndexOf(Main, Subs) = -1 Then
+                Dim category As New SettingCategory
+                category.MainCat = Main
+                category.SubCats = Subs
+                categories.Add(category)
             End If
         Next
 
-        Return dbl
+        Return categories
     End Function
 
     ''' <summary>
